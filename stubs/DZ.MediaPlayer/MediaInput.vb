@@ -1,0 +1,18 @@
+' Replacement for DZ.MediaPlayer's media input: it only names the file that LibVLCSharp plays.
+Namespace DZ.MediaPlayer.Io
+
+    Public Enum MediaInputType
+        File
+    End Enum
+
+    Public Class MediaInput
+        Public ReadOnly Type As MediaInputType
+        Public ReadOnly Source As String
+
+        Public Sub New(ByVal type As MediaInputType, ByVal source As String)
+            Me.Type = type
+            Me.Source = source
+        End Sub
+    End Class
+
+End Namespace
