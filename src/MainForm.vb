@@ -79,9 +79,9 @@ Public Class MainForm
         conSkype()
         '接続可能コンタクトの取得
         userList.Items.Clear()
-        userList.DataSource = chkSkypeContacts()
         userList.DisplayMember = "NAME"
         userList.ValueMember = "ID"
+        userList.DataSource = chkSkypeContacts()
 
         '音量の初期設定
         volBar.Value = vlcControl.Volume()
