@@ -124,8 +124,8 @@ Public Class MainForm
                 MsgBox("プレイリスト追加" & ex.Message)
             End Try
 
+            fileTxt.Text = chk_file
         End If
-        fileTxt.Text = chk_file
     End Sub
 
     Private Sub userList_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
