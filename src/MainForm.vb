@@ -155,6 +155,12 @@ Public Class MainForm
 
     End Sub
 
+    Private Sub fileTxt_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles fileTxt.DragEnter
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then
+            e.Effect = DragDropEffects.Copy
+        End If
+    End Sub
+
     Private Sub fileTxt_TextBox_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles fileTxt.DragDrop
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
             Dim filePath As Object = e.Data.GetData(DataFormats.FileDrop)
