@@ -5,6 +5,15 @@ Public Class PlayerTests
         Return forms.All(Function(f) f.vlcControl.State = state)
     End Function
 
+    ' After a stop: play enabled, the seek bar back to 0, the rest disabled.
+    Private Shared Sub AssertReset(ByVal form As MainForm)
+        Assert.Equal(0, Find(Of TrackBar)(form, "seekBar").Value)
+        Assert.True(Find(Of Button)(form, "startBtn").Enabled)
+        For Each name In {"pauseBtn", "stopBtn", "syncBtn", "seekBar"}
+            Assert.False(Find(Of Control)(form, name).Enabled, name)
+        Next
+    End Sub
+
     <Fact>
     Public Sub Play_pause_and_play_again_act_once_on_both_sides()
         Dim forms = {Ready("alice", "bob"), Ready("bob", "alice")}
@@ -38,11 +47,7 @@ Public Class PlayerTests
         Assert.True(WaitFor(Function() Both(forms, 2)))
         Pump(0.5)
         For Each form In forms
-            Assert.Equal(0, Find(Of TrackBar)(form, "seekBar").Value)
-            Assert.True(Find(Of Button)(form, "startBtn").Enabled)
-            For Each name In {"pauseBtn", "stopBtn", "syncBtn", "seekBar"}
-                Assert.False(Find(Of Control)(form, name).Enabled, name)
-            Next
+            AssertReset(form)
         Next
     End Sub
 
@@ -91,10 +96,7 @@ Public Class PlayerTests
 
         Assert.True(WaitFor(Function() Find(Of Button)(form, "startBtn").Enabled))
         Assert.Equal(2, CInt(form.vlcControl.State))
-        Assert.Equal(0, seekBar.Value)
-        For Each name In {"pauseBtn", "stopBtn", "syncBtn", "seekBar"}
-            Assert.False(Find(Of Control)(form, name).Enabled, name)
-        Next
+        AssertReset(form)
     End Sub
 
     <Fact>
