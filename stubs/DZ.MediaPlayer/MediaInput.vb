@@ -6,11 +6,10 @@ Namespace DZ.MediaPlayer.Io
     End Enum
 
     Public Class MediaInput
-        Public ReadOnly Type As MediaInputType
         Public ReadOnly Source As String
 
+        ' Only files are played, so the type is not kept.
         Public Sub New(ByVal type As MediaInputType, ByVal source As String)
-            Me.Type = type
             Me.Source = source
         End Sub
     End Class
