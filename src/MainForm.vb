@@ -354,6 +354,7 @@ Public Class MainForm
         Catch ex As Exception
             MsgBox("Skypeへの接続に失敗しました。" & ex.ToString, _
                                    MsgBoxStyle.Information)
+            Skype = Nothing
         End Try
 
     End Sub
@@ -371,6 +372,7 @@ Public Class MainForm
         dR("ID") = ""
         dR("NAME") = ""
         dT.Rows.Add(dR)
+        If Skype Is Nothing Then Return dT
 
 
         ' Only online, not-available and away friends get a row. A row made for any other status

@@ -20,6 +20,21 @@ Public Class ChatTests
     End Sub
 
     <Fact>
+    Public Sub A_client_that_cannot_be_reached_shows_the_message_and_lists_only_the_blank_row()
+        Directory.Delete(ChatFolder, True)
+        File.WriteAllText(ChatFolder, "")
+        Dim message = False
+        AnswerDialog(Sub(dialog)
+                         message = True
+                         dialog.Close()
+                     End Sub)
+        Dim form = Open("alice")
+
+        Assert.True(message)
+        Assert.Equal(1, CType(Find(Of ComboBox)(form, "userList").DataSource, DataTable).Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub Picking_a_contact_opens_its_chat_and_enables_play_and_volume_and_the_blank_row_disables_them()
         Dim form = Open("alice")
         Dim list = Find(Of ComboBox)(form, "userList")
