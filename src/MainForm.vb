@@ -11,7 +11,7 @@ Public Class MainForm
     Public WithEvents Skype As SKYPE4COMLib.Skype
 
     Public skUser As SKYPE4COMLib.User
-    Public oUser As SKYPE4COMLib.Chat
+    Public contactChat As SKYPE4COMLib.Chat
 
     ''' <summary>
     ''' Skype_MessageStatus acts on commands only while both of these flags are True.
@@ -235,24 +235,24 @@ Public Class MainForm
     Private Sub startBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles startBtn.Click
         ' Host buttons only send the command. Playback and button states change in
         ' Skype_MessageStatus when the message is seen, on this machine as well as the contact's.
-        oUser.SendMessage("@再生")
+        contactChat.SendMessage("@再生")
     End Sub
 
     Private Sub stopBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles stopBtn.Click
 
-        oUser.SendMessage("@停止")
+        contactChat.SendMessage("@停止")
     End Sub
 
     Private Sub pauseBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pauseBtn.Click
 
-        oUser.SendMessage("@一時停止")
+        contactChat.SendMessage("@一時停止")
     End Sub
 
     Private Sub syncBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles syncBtn.Click
 
         ' Position is a fraction of the media length (0 to 1), not a time. Both sides must have
         ' the same file for the sync to land at the same spot.
-        oUser.SendMessage("@同期/" & vlcControl.Position)
+        contactChat.SendMessage("@同期/" & vlcControl.Position)
 
     End Sub
 
@@ -425,12 +425,12 @@ Public Class MainForm
 
         '相手との会話ウィンドウ作成
         skUser = Skype.User(contactName)
-        oUser = Skype.CreateChatWith(skUser.Handle)
+        contactChat = Skype.CreateChatWith(skUser.Handle)
 
-        If oUser.FriendlyName = "system.data.datarowview" Or oUser.FriendlyName = "" Then
+        If contactChat.FriendlyName = "system.data.datarowview" Or contactChat.FriendlyName = "" Then
             '通常の動作　空白を入れるとパスにウィンドウが表示されてしまいます。
         Else
-            oUser.OpenWindow()
+            contactChat.OpenWindow()
         End If
 
     End Sub

@@ -40,7 +40,7 @@ Public Class ChatTests
         Dim list = Find(Of ComboBox)(form, "userList")
 
         list.SelectedValue = "bob"
-        Assert.Equal("Bob", form.oUser.FriendlyName)
+        Assert.Equal("Bob", form.contactChat.FriendlyName)
         Assert.True(Find(Of Button)(form, "startBtn").Enabled)
         Assert.True(Find(Of TrackBar)(form, "volBar").Enabled)
 
