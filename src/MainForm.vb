@@ -189,7 +189,7 @@ Public Class MainForm
     End Sub
     'クライアント動作
     Public Sub cMplay()
-        If vlcControl.State = 2 Then '初回再生時は再生
+        If vlcControl.State = DZ.MediaPlayer.Vlc.WindowsForms.VlcPlayerState.Stopped Then '初回再生時は再生
             '表示してから再生
             Me.vlcControl.Show()
             Me.vlcControl.Visible = True
@@ -197,7 +197,7 @@ Public Class MainForm
             ' is True.
             Me.vlcControl.Play(target)
         Else
-            If vlcControl.State = 1 Then '一時停止後の再生なら再開
+            If vlcControl.State = DZ.MediaPlayer.Vlc.WindowsForms.VlcPlayerState.Paused Then '一時停止後の再生なら再開
                 vlcControl.PauseOrResume()
             End If
         End If
@@ -219,13 +219,13 @@ Public Class MainForm
     Public Sub cMsync(ByVal syncTime As String)
         ' PauseOrResume is called twice around setting Position, so the player ends in the same
         ' state it was in before the seek.
-        If vlcControl.State = 1 Then
+        If vlcControl.State = DZ.MediaPlayer.Vlc.WindowsForms.VlcPlayerState.Paused Then
             vlcControl.PauseOrResume()
             ' syncTime is text, so this relies on implicit conversion to a number. Text that is
             ' not a number throws.
             vlcControl.Position = syncTime
             vlcControl.PauseOrResume()
-        ElseIf vlcControl.State = 0 Then
+        ElseIf vlcControl.State = DZ.MediaPlayer.Vlc.WindowsForms.VlcPlayerState.Playing Then
             vlcControl.Position = syncTime
         End If
 

@@ -53,7 +53,7 @@ Public MustInherit Class FormTest
     ' Plays the video on the first form, and waits until all of them play.
     Protected Shared Sub Play(ParamArray forms() As MainForm)
         Click(forms(0), "startBtn")
-        Assert.True(WaitFor(Function() forms.All(Function(f) f.vlcControl.State = 0 AndAlso f.vlcControl.Time.TotalMilliseconds > 0)))
+        Assert.True(WaitFor(Function() forms.All(Function(f) f.vlcControl.State = VlcPlayerState.Playing AndAlso f.vlcControl.Time.TotalMilliseconds > 0)))
     End Sub
 
     Protected Function Playing(ByVal user As String, ByVal contact As String) As MainForm

@@ -1,7 +1,7 @@
 Public Class PlayerTests
     Inherits FormTest
 
-    Private Shared Function Both(ByVal forms() As MainForm, ByVal state As Integer) As Boolean
+    Private Shared Function Both(ByVal forms() As MainForm, ByVal state As VlcPlayerState) As Boolean
         Return forms.All(Function(f) f.vlcControl.State = state)
     End Function
 
@@ -27,14 +27,14 @@ Public Class PlayerTests
         Next
 
         Click(forms(0), "pauseBtn")
-        Assert.True(WaitFor(Function() Both(forms, 1)))
+        Assert.True(WaitFor(Function() Both(forms, VlcPlayerState.Paused)))
         Pump(1)
-        Assert.True(Both(forms, 1))
+        Assert.True(Both(forms, VlcPlayerState.Paused))
         Assert.True(forms.All(Function(f) Find(Of Button)(f, "startBtn").Enabled AndAlso Not Find(Of Button)(f, "pauseBtn").Enabled))
 
         Dim paused = forms(1).vlcControl.Time
         Click(forms(0), "startBtn")
-        Assert.True(WaitFor(Function() Both(forms, 0)))
+        Assert.True(WaitFor(Function() Both(forms, VlcPlayerState.Playing)))
         Assert.True(forms(1).vlcControl.Time >= paused)
     End Sub
 
@@ -44,7 +44,7 @@ Public Class PlayerTests
         Play(forms)
 
         Click(forms(1), "stopBtn")
-        Assert.True(WaitFor(Function() Both(forms, 2)))
+        Assert.True(WaitFor(Function() Both(forms, VlcPlayerState.Stopped)))
         Pump(0.5)
         For Each form In forms
             AssertReset(form)
@@ -56,7 +56,7 @@ Public Class PlayerTests
         Dim forms = {Ready("alice", "bob"), Ready("bob", "alice")}
         Play(forms)
         Click(forms(0), "pauseBtn")
-        Assert.True(WaitFor(Function() Both(forms, 1)))
+        Assert.True(WaitFor(Function() Both(forms, VlcPlayerState.Paused)))
         Dim seekBar = Find(Of TrackBar)(forms(0), "seekBar")
         seekBar.Value = 600
         Raise(seekBar, "OnScroll", EventArgs.Empty)
@@ -65,7 +65,7 @@ Public Class PlayerTests
         Click(forms(0), "syncBtn")
         Assert.True(WaitFor(Function() Math.Abs(forms(1).vlcControl.Position - 0.6) < 0.05))
         Pump(0.5)
-        Assert.True(Both(forms, 1))
+        Assert.True(Both(forms, VlcPlayerState.Paused))
     End Sub
 
     <Fact>
@@ -95,7 +95,7 @@ Public Class PlayerTests
         Raise(seekBar, "OnScroll", EventArgs.Empty)
 
         Assert.True(WaitFor(Function() Find(Of Button)(form, "startBtn").Enabled))
-        Assert.Equal(2, CInt(form.vlcControl.State))
+        Assert.Equal(VlcPlayerState.Stopped, form.vlcControl.State)
         AssertReset(form)
     End Sub
 
