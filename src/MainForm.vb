@@ -37,10 +37,10 @@ Public Class MainForm
         With Me.vlcControl
             .Location = New System.Drawing.Point(0, 0)
             .Size = New System.Drawing.Size(662, 510)
-            .Anchor = CType((((System.Windows.Forms.AnchorStyles.Top _
-                            Or System.Windows.Forms.AnchorStyles.Bottom) _
-                            Or System.Windows.Forms.AnchorStyles.Left) _
-                            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+            .Anchor = System.Windows.Forms.AnchorStyles.Top _
+                            Or System.Windows.Forms.AnchorStyles.Bottom _
+                            Or System.Windows.Forms.AnchorStyles.Left _
+                            Or System.Windows.Forms.AnchorStyles.Right
         End With
 
         'プレーヤーの初期化
@@ -109,11 +109,6 @@ Public Class MainForm
         Dim chk_file As String = ""
 
         chk_file = cF.selectFile()
-        Try
-
-        Catch ex As Exception
-
-        End Try
         If chk_file <> "" Then
             Try
                 '一曲目のみ対応　キューが必要
@@ -163,15 +158,9 @@ Public Class MainForm
 
     Private Sub fileTxt_TextBox_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles fileTxt.DragDrop
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
-            Dim filePath As Object = e.Data.GetData(DataFormats.FileDrop)
-            Dim fPath() As String = filePath
+            Dim fPath() As String = e.Data.GetData(DataFormats.FileDrop)
             ' Only the first dropped file is used.
             Dim chk_file As String = fPath(0)
-            Try
-
-            Catch ex As Exception
-
-            End Try
             If chk_file <> "" Then
                 Try
                     '一曲目のみ対応　キューが必要
